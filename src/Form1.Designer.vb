@@ -48,6 +48,7 @@ Partial Class Form1
         '
         'SrcTextBox
         '
+        Me.SrcTextBox.AllowDrop = True
         Me.SrcTextBox.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.SrcTextBox.Location = New System.Drawing.Point(59, 19)

@@ -105,7 +105,7 @@ Public Class Form1
 
                                 Words = Split(Replacens, vbTab)
                                 If Words.Length <> 2 Then
-                                    MessageBox.Show((count + 1).ToString + "行目に表記違反があります。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                                    MessageBox.Show((count - dic.Count + 1).ToString + "行目に表記違反があります。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                                     Replacens = ""
                                 Else
                                     Dim nword(1) As String
@@ -122,7 +122,8 @@ Public Class Form1
                 End If
             End If
 
-            ' count covers both dictionaries, giving the bar one step per loaded entry.
+            ' count covers both dictionaries as loaded; StartButton sets the maximum again to the
+            ' entries it applies, since 設定 can grow the user dictionary.
             ProgressBar.Value = 0
             ProgressBar.Minimum = 0
             ProgressBar.Maximum = count
@@ -179,7 +180,7 @@ Public Class Form1
         OpenFileDialog.InitialDirectory = ""
         OpenFileDialog.Filter = "テキストファイル(*.txt)|*.txt|すべてのファイル(*.*)|*.*"
         OpenFileDialog.FilterIndex = 1
-        OpenFileDialog.Title = "変換元ファイルを選択してください"
+        OpenFileDialog.Title = "変換先ファイルを選択してください"
         OpenFileDialog.RestoreDirectory = True
         ' Existence checks are off so a new output file name can be typed.
         OpenFileDialog.CheckFileExists = False
@@ -205,6 +206,7 @@ Public Class Form1
 
         ' Blocks a second run; it is re-enabled on read failure and after writing.
         StartButton.Enabled = False
+        ProgressBar.Maximum = dic.Count + UserDic.Count
 
         Try
             Dim reader As New StreamReader(SrcFilename, Encoding.GetEncoding("Shift_JIS"))
@@ -229,7 +231,7 @@ Public Class Form1
             For i = 0 To UserDic.Count - 1
 
                 mojiretsu = mojiretsu.Replace(UserDic(i)(0), UserDic(i)(1))
-                ProgressBar.Value = i
+                ProgressBar.Value = dic.Count + i
             Next
 
         End If
@@ -270,8 +272,7 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Only the first dropped file is used, and only its name without the folder, so StartButton
-    ''' resolves it against the current directory.
+    ''' Only the first dropped file is used, with its whole path.
     ''' </summary>
     Private Sub SrcTextBox_DragDrop(sender As Object, e As DragEventArgs) Handles SrcTextBox.DragDrop
         '   エクスプローラーからドロップされたものがファイルならば
@@ -281,7 +282,7 @@ Public Class Form1
         Dim ddfiles As String() = CType(e.Data.GetData(DataFormats.FileDrop, False), String())
 
         'TextBoxに表示する
-        SrcTextBox.Text = System.IO.Path.GetFileName(ddfiles(0))
+        SrcTextBox.Text = ddfiles(0)
 
     End Sub
 
