@@ -230,7 +230,11 @@ Public Class Form1
         If SetupButton.Enabled Then
             For i = 0 To UserDic.Count - 1
 
-                mojiretsu = mojiretsu.Replace(UserDic(i)(0), UserDic(i)(1))
+                ' A User.dic line that starts with a tab, or a pair changed to an empty 変換前 in
+                ' 設定, has nothing to replace; String.Replace would throw on it.
+                If UserDic(i)(0) <> "" Then
+                    mojiretsu = mojiretsu.Replace(UserDic(i)(0), UserDic(i)(1))
+                End If
                 ProgressBar.Value = dic.Count + i
             Next
 

@@ -60,6 +60,7 @@ Public Class UserDictionaryTests
     Sub AppliesEveryEntryAfterTheUserDictionaryGrew()
         App.Fresh(registered:=True)
         App.MakeDictionary("できる/出来る")
+        File.WriteAllLines("User.dic", {vbTab & "x"}, App.Sjis)
         App.Run(Sub(main)
                     main.SetupButton.PerformClick()
                     Dim setup As Form2 = StrengthReplace.My.MyProject.Forms.Form2
