@@ -43,21 +43,26 @@ Module App
         Dim failure As Exception = Nothing
         Dim ui As New Thread(
             Sub()
-                Dim main As Form1 = StrengthReplace.My.MyProject.Forms.Form1
-                Dim answering As New Windows.Forms.Timer With {.Interval = 50}
-                AddHandler answering.Tick, AddressOf Answer
-                answering.Start()
-                AddHandler main.Shown,
-                    Sub()
-                        Try
-                            body(main)
-                        Catch ex As Exception
-                            failure = ex
-                        End Try
-                        main.Close()
-                    End Sub
-                StrengthReplace.My.MyProject.Application.Run(New String() {})
-                answering.Dispose()
+                Try
+                    Dim main As Form1 = StrengthReplace.My.MyProject.Forms.Form1
+                    Dim answering As New Windows.Forms.Timer With {.Interval = 50}
+                    AddHandler answering.Tick, AddressOf Answer
+                    answering.Start()
+                    AddHandler main.Shown,
+                        Sub()
+                            Try
+                                body(main)
+                            Catch ex As Exception
+                                failure = ex
+                            End Try
+                            main.Close()
+                        End Sub
+                    StrengthReplace.My.MyProject.Application.Run(New String() {})
+                    answering.Dispose()
+                Catch ex As Exception
+                    ' A program that cannot start, as with no display, fails the test.
+                    failure = ex
+                End Try
             End Sub)
         ui.SetApartmentState(ApartmentState.STA)
         ui.Start()
