@@ -1,6 +1,6 @@
 Imports System.IO
 
-''' <summary>Jobs 9, 1 and 5: the built-in dictionary made by SecretButton, loaded and applied.</summary>
+''' <summary>The built-in dictionary made by SecretButton, loaded and applied.</summary>
 Public Class DictionaryTests
     <Fact>
     Sub BuildsTheDictionaryThenConvertsInOrder()

@@ -1,6 +1,6 @@
 Imports System.IO
 
-''' <summary>Jobs 2, 3 and 4: picking and dropping the files.</summary>
+''' <summary>Picking and dropping the files.</summary>
 Public Class FileTests
     <Fact>
     Sub PicksTheSourceAndANewDestination()

@@ -1,6 +1,6 @@
 Imports System.IO
 
-''' <summary>Jobs 1 and 8: the start and the remembered paths.</summary>
+''' <summary>The start and the remembered paths.</summary>
 Public Class StartTests
     <Fact>
     Sub StartsUnregisteredWithTheShippedDictionary()

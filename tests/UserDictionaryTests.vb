@@ -1,7 +1,7 @@
 Imports System.IO
 Imports StrengthReplace
 
-''' <summary>Jobs 6 and 7: registering, and keeping the user dictionary in 設定.</summary>
+''' <summary>Registering, and keeping the user dictionary in 設定.</summary>
 Public Class UserDictionaryTests
     <Fact>
     Sub AWrongKeyChangesNothing()
