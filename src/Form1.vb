@@ -23,8 +23,6 @@ Public Class Form1
     Public Shared Property Form1Instance As Form1
 
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles Me.Load
-        Dim Replacen As String = String.Empty
-
         Dim Replacens As String
         Dim filename As String = ""
         Dim count As Integer = 0

@@ -33,7 +33,7 @@ Public Class Form2
             Dim str(1) As String
             str(0) = dic2(i)(0)
             str(1) = dic2(i)(1)
-            sw.WriteLine(str(0) & Chr(9) & str(1))
+            sw.WriteLine(str(0) & vbTab & str(1))
 
             Application.DoEvents()
         Next i
