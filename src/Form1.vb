@@ -23,7 +23,7 @@ Public Class Form1
     Public Shared Property Form1Instance As Form1
 
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles Me.Load
-        Dim Replacens As String
+        Dim line As String
         Dim filename As String = ""
         Dim count As Integer = 0
 
@@ -65,25 +65,25 @@ Public Class Form1
 
             Using reader As New StreamReader(filename, Encoding.GetEncoding("Shift_JIS"))
 
-                Replacens = reader.ReadLine()
+                line = reader.ReadLine()
                 ' ReadLine returns Nothing at end of file, which VB compares equal to "". Reading
                 ' therefore stops at end of file or at the first blank line, and entries after a
                 ' blank line are ignored.
-                While Replacens <> ""
-                    If Replacens <> "" Then
+                While line <> ""
+                    If line <> "" Then
 
-                        Words = Split(Replacens, vbTab)
+                        Words = Split(line, vbTab)
                         ' A line without exactly one tab stops reading after the message; entries
                         ' already added stay in use.
                         If Words.Length <> 2 Then
                             MessageBox.Show((count + 1).ToString + "行目に表記違反があります。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                            Replacens = ""
+                            line = ""
                         Else
                             Dim nword(1) As String
                             nword(0) = DecryptString(Words(0), password.Substring(3, 20))
                             nword(1) = DecryptString(Words(1), password.Substring(1, 25))
                             dic.Add(nword)
-                            Replacens = reader.ReadLine()
+                            line = reader.ReadLine()
                             count += 1
                         End If
                     End If
@@ -97,20 +97,20 @@ Public Class Form1
                 If File.Exists(filename) Then
                     Using reader As New StreamReader(filename, Encoding.GetEncoding("Shift_JIS"))
 
-                        Replacens = reader.ReadLine()
-                        While Replacens <> ""
-                            If Replacens <> "" Then
+                        line = reader.ReadLine()
+                        While line <> ""
+                            If line <> "" Then
 
-                                Words = Split(Replacens, vbTab)
+                                Words = Split(line, vbTab)
                                 If Words.Length <> 2 Then
                                     MessageBox.Show((count - dic.Count + 1).ToString + "行目に表記違反があります。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                                    Replacens = ""
+                                    line = ""
                                 Else
                                     Dim nword(1) As String
                                     nword(0) = Words(0)
                                     nword(1) = Words(1)
                                     UserDic.Add(nword)
-                                    Replacens = reader.ReadLine()
+                                    line = reader.ReadLine()
                                     count += 1
                                 End If
                             End If
@@ -137,7 +137,7 @@ Public Class Form1
     ''' Exposes the same UserDic list, not a copy; assigning a new list changes what StartButton
     ''' applies.
     ''' </summary>
-    Public Property dicc As ArrayList
+    Public Property UserDictionary As ArrayList
         Get
             Return UserDic
         End Get
@@ -241,10 +241,10 @@ Public Class Form1
 
             ' The destination is overwritten, not appended, and WriteLine adds a line break after
             ' the text.
-            Dim sr As New StreamWriter(DesFilename, False, Encoding.GetEncoding("Shift_JIS"))
+            Dim writer As New StreamWriter(DesFilename, False, Encoding.GetEncoding("Shift_JIS"))
 
-            sr.WriteLine(mojiretsu)
-            sr.Close()
+            writer.WriteLine(mojiretsu)
+            writer.Close()
         Catch ex As Exception
             MessageBox.Show("変換先ファイルの書き込みに失敗しました。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -294,7 +294,7 @@ Public Class Form1
     ''' </summary>
     Private Sub SecretButton_Click(sender As Object, e As EventArgs) Handles SecretButton.Click
         Dim i As Integer
-        Dim Replacens As String
+        Dim line As String
         Dim ndic As New ArrayList
         Dim count As Integer = 0
         Dim Words As String()
@@ -308,20 +308,20 @@ Public Class Form1
         Try
             Using reader As New StreamReader(filename, Encoding.GetEncoding("Shift_JIS"))
 
-                Replacens = reader.ReadLine()
-                While Replacens <> ""
-                    If Replacens <> "" Then
+                line = reader.ReadLine()
+                While line <> ""
+                    If line <> "" Then
 
-                        Words = Split(Replacens, "/")
+                        Words = Split(line, "/")
                         If Words.Length <> 2 Then
                             MessageBox.Show((count + 1).ToString + "行目に表記違反があります。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                            Replacens = ""
+                            line = ""
                         Else
                             Dim nword(1) As String
                             nword(0) = Words(0)
                             nword(1) = Words(1)
                             ndic.Add(nword)
-                            Replacens = reader.ReadLine()
+                            line = reader.ReadLine()
                             count += 1
                         End If
                     End If

@@ -16,7 +16,7 @@ Public Class Form2
 
         ' This shares Form1's ArrayList rather than copying it, so adding, editing or deleting
         ' here changes the main window's dictionary at once.
-        dic2 = Form1.Form1Instance.dicc
+        dic2 = Form1.Form1Instance.UserDictionary
 
         For i As Integer = 0 To dic2.Count - 1
             ' ListView row i must match dic2(i); edit, delete and click all look up dic2 by the
@@ -57,7 +57,7 @@ Public Class Form2
         str(1) = AfterTextBox.Text
         dic2.Add(str)
 
-        Form1.Form1Instance.dicc = dic2
+        Form1.Form1Instance.UserDictionary = dic2
 
         DicListView.Items.Add(dic2(dic2.Count - 1)(0), dic2.Count - 1)
         DicListView.Items(dic2.Count - 1).SubItems.Add(dic2(dic2.Count - 1)(1))
