@@ -101,7 +101,7 @@ Module App
                     dialog.DialogResult = DialogResult.OK
                 Else
                     Fill(dialog, Replies.Dequeue())
-                    CType(dialog.AcceptButton, Button).PerformClick()
+                    dialog.AcceptButton.PerformClick()
                 End If
                 Exit For
             End If
